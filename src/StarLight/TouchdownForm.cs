@@ -364,11 +364,11 @@ namespace StarLight
             get { return GetApplicationDirectory(); }
         }
         /// <summary>
-        /// CodeBase is a URI. Removing the file:\ prefix leaves a plain folder path.
+        /// CodeBase is a URI. Its local path is the program file's plain path.
         /// </summary>
         private string GetApplicationDirectory()
         {
-            return System.IO.Path.GetDirectoryName(Assembly.GetExecutingAssembly().GetName().CodeBase).Replace(@"file:\", "");
+            return System.IO.Path.GetDirectoryName(new Uri(Assembly.GetExecutingAssembly().GetName().CodeBase).LocalPath);
 
         }
 		/// <summary>
@@ -1008,6 +1008,7 @@ namespace StarLight
                     using (Graphics g = Graphics.FromImage(backBuffer)) {
                         playField.UpdateGame(g, ship.XUpdateValue, ship.YUpdateValue, ship.XUpdateValue, ship.YUpdateValue, ship.xposition, ship.yposition, ship.fuel, ship.shield, ship.damage, ship.SpriteRectangle.X, ship.SpriteRectangle.Y, MyGVector);
                     }
+                    updateScoreDisplay();
                     Invalidate();
                     break;
                 case GameStates.attract:
@@ -1015,7 +1016,7 @@ namespace StarLight
                         // The intro level is built only once per visit to attract. menuItem7
                         // clears introloaded so it is built again.
                         if (!introloaded) { initGameLevels(99); currentLevel = gameLevels[0] as GameLevel; activateLevel(currentLevel); introloaded = true; }
-                        GVector MyGVector = mySensor.GetGVector();
+                        MyGVector = mySensor.GetGVector();
                         playField.Updateintro(g, ship.XUpdateValue, ship.YUpdateValue, ship.XUpdateValue, ship.YUpdateValue, ship.xposition, ship.yposition, ship.fuel, ship.shield, ship.damage, ship.SpriteRectangle.X, ship.SpriteRectangle.Y, MyGVector);
                         Invalidate();
                     }
