@@ -5,6 +5,6 @@ namespace StarLight
     /// </summary>
     public enum MissileSpriteStates
         {
-        loaded, flyingright,flyingleft,flyingcenter,invisible
+        loaded, flyingright,flyingleft,flyingcenter
         }
     }

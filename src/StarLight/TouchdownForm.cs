@@ -798,7 +798,7 @@ namespace StarLight
 
         #region checkMissile
         private void checkMissile() {
-            if (playField.missile.State != MissileSpriteStates.invisible) {
+            if (playField.missile.State != MissileSpriteStates.loaded) {
                 // Some return codes have special meanings. 33, 34 and 35 each raise one unlock
                 // counter and then count as a single point. 74 repairs 10 damage while damage is
                 // above 20 and adds 10 shield while shield is below 80. 98 advances the level. Any

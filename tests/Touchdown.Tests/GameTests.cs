@@ -147,13 +147,25 @@ namespace Touchdown.Tests
 		}
 
 		[Fact]
-		public void G4_EnterFiresTheCurrentWeapon()
+		public void G4_EnterFiresTheCurrentWeaponAndOnlyAFlyingMissileScores()
 		{
 			NewGame();
-			form.ship.State = ShipSpriteStates.visibleleft;
+			Tick(20);
+			Assert.StartsWith("Scr: 0 ", form.Text);
+			Assert.All(Level.Waves.Cast<AttackWave>(), w => Assert.Equal(AlienSpriteStates.visible, w.ASprite.State));
+			// Sink until the first factory (tag 16, two hits to kill) is level with the ship, then fire right at it twice.
+			AlienSprite factory = Level.Waves.Cast<AttackWave>().First(w => w.ASprite.Tag == 16).ASprite;
+			for (int i = 0; i < 3; i++) { Key(Keys.Down); Tick(5); }
+			Key(Keys.Right);
 			Press('\r');
-			Assert.Equal(MissileSpriteStates.flyingleft, PlayField.missile.State);
+			Assert.Equal(MissileSpriteStates.flyingright, PlayField.missile.State);
 			Assert.Equal(1, PlayField.missile.rocket2weapon);
+			Tick(3);
+			Assert.Equal(MissileSpriteStates.loaded, PlayField.missile.State);
+			Press('\r');
+			Tick(2);
+			Assert.Equal(AlienSpriteStates.invisible, factory.State);
+			Assert.StartsWith("Scr: 16 ", form.Text);
 		}
 
 		[Fact]
