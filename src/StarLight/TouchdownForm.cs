@@ -385,6 +385,14 @@ namespace StarLight
 			firegasSound.Stream = this.GetType().Assembly.GetManifestResourceStream("Touchdown.sounds.shotgas.wav");
 			fire3Sound.Stream = this.GetType().Assembly.GetManifestResourceStream("Touchdown.sounds.shot3.wav");
 			fire2Sound.Stream = this.GetType().Assembly.GetManifestResourceStream("Touchdown.sounds.missile1.wav");
+			hitSound.Load();
+			hatchSound.Load();
+			myHeliPlayer.Load();
+			explodeSound.Load();
+			fireSound.Load();
+			firegasSound.Load();
+			fire3Sound.Load();
+			fire2Sound.Load();
 
 			// Create backbuffer
 			backBuffer = new Bitmap( ClientSize.Width, ClientSize.Height );
