@@ -38,6 +38,8 @@ Public Class Form1
         ' Scales 0–100 to NAudio's 0–1 range, e.g. 75 becomes 0.75.
         audioPlayer.Volume = AudioVolume / 100
         ' Timer Intervall
+        ' A missing or non-positive setting keeps the timer's own interval (100 ms).
+        If MyIntervall < 1 Then MyIntervall = Timer1.Interval
         Timer1.Interval = MyIntervall
         ' Audio Device
         AudioDevice = Val(ini.WertLesen("Config", "SoundDevice", "", 1024))
@@ -52,13 +54,12 @@ Public Class Form1
         ' device order at startup selects a different device.
         If Not deviceManager.SelectDevice(cboAudioDevice, index) Then
             MessageBox.Show(String.Format("The Device {0} is not found", AudioDevice), "Audio", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Exit Sub
         End If
 
         LoadWavFiles()
         ' Val maps the saved value to CheckState: 0 Unchecked, 1 Checked.
         CheckBox1.CheckState = Val(minimiert)
-        If minimiert Then
+        If Val(minimiert) <> 0 Then
             Me.WindowState = FormWindowState.Minimized
         End If
 

@@ -3,7 +3,7 @@ Imports FSUIPC
 Namespace TouchDown
 Public Class TouchdownDetector
     Private ReadOnly onGroundOffset As New Offset(Of UShort)(&H366)   ' 0 = airborne, 1 = on ground
-    Private ReadOnly touchdownVSOffset As New Offset(Of UShort)(&H30C)
+    Private ReadOnly touchdownVSOffset As New Offset(Of Integer)(&H30C)
     ''' <summary>
     ''' Starts True so that a session beginning on the ground raises no touchdown.
     ''' </summary>
@@ -20,8 +20,8 @@ Public Class TouchdownDetector
         If Not wasOnGround AndAlso onGround Then
             ' Touchdown event
             Dim rawVS As Integer = touchdownVSOffset.Value
-            ' Divides by 65536 overall, so a raw value of 65536 gives about 196.85.
-            Dim fpm As Double = (rawVS / 256.0 * 60.0 * 3.280839895) / 256.0 ' Convert to FPM
+            ' The raw value is in 256ths of a metre per second, so a raw value of 256 gives about 196.85.
+            Dim fpm As Double = rawVS / 256.0 * 60.0 * 3.280839895 ' Convert to FPM
             RaiseEvent Touchdown(fpm)
         End If
 

@@ -19,10 +19,15 @@ Public Class Form1Tests
             ' Xvfb has no window manager to minimize the window, so only the option is checked.
             Assert.Equal(CheckState.Checked, form.CheckBox1.CheckState)
         End Using
+        Using form = OpenForm("SoundDevice=1,SoundVolume=40,SoundFile=touchdown.wav,X=120,y=80")
+            ' With no Intervall and no minimiert entry the window opens and the timer keeps its own 100 ms.
+            Assert.True(form.Visible)
+            Assert.Equal(100, form.Timer1.Interval)
+        End Using
     End Sub
 
     <Fact>
-    Public Sub T1_UnknownDeviceWarnsAndStopsLoading()
+    Public Sub T1_UnknownDeviceWarnsAndLoadingGoesOn()
         Dim captions As New List(Of String)
         Dim closer As New Timer With {.Interval = 50}
         AddHandler closer.Tick, Sub()
@@ -32,12 +37,12 @@ Public Class Form1Tests
                                     Next
                                 End Sub
         closer.Start()
-        Using form = OpenForm(StandardIni.Replace("SoundDevice=1", "SoundDevice=5"))
+        Using form = OpenForm(StandardIni.Replace("SoundDevice=1", "SoundDevice=5").Replace("minimiert=0", "minimiert=1"))
             closer.Stop()
             Assert.Equal({"Audio"}, captions)
             Assert.Equal(-1, form.cboAudioDevice.SelectedIndex)
-            ' Loading stopped before the sound files and the minimized option.
-            Assert.Empty(form.ComboBox1.Items)
+            ' Loading goes on with the sound files and the minimized option.
+            Assert.Equal(CheckState.Checked, form.CheckBox1.CheckState)
         End Using
     End Sub
 
@@ -61,14 +66,15 @@ Public Class Form1Tests
     <Fact>
     Public Sub T3_TouchdownShowsTheRateAndPlaysTheSound()
         Using form = OpenForm()
-            Simulator("0366=0" & vbLf & "030C=4096")
+            Simulator("0366=0" & vbLf & "030C=-512")
             Raise(form, "TimerConnection_Tick")
             Raise(form, "Timer1_Tick")
             Assert.Equal("Touchdown: ", form.Label1.Text)
 
-            Simulator("0366=1" & vbLf & "030C=4096")
+            ' The simulator gives the descent as a negative rate in 256ths of a metre per second.
+            Simulator("0366=1" & vbLf & "030C=-512")
             Dim played = Printed(Sub() Raise(form, "Timer1_Tick"))
-            Assert.Equal("Touchdown: 12 ft/min", form.Label1.Text)
+            Assert.Equal("Touchdown: -394 ft/min", form.Label1.Text)
             Assert.Equal("Updater Touchdown running", form.Label3.Text)
             Assert.Equal("Headphones (Stand-in Audio): played 13230 bytes, peak 0.244", played.Trim())
         End Using

@@ -40,7 +40,7 @@ Public Class RuleTests
             detector.Update()
         Next
         Assert.Equal(2, rates.Count)
-        Assert.Equal(65535 / 65536 * 60 * 3.280839895, rates(0), 6)
+        Assert.Equal(65535 / 256 * 60 * 3.280839895, rates(0), 6)
     End Sub
 
     <Fact>
