@@ -1,5 +1,5 @@
 /* Stand-in for the Windows CE aygshell.dll sound calls, built as libaygshell.so beside the game.
-   There is no sound device: a play writes one line to stderr. */
+   There is no sound device: a play or a stop writes one line to stderr. */
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
@@ -34,5 +34,20 @@ uint32_t SndPlayAsync(void *sound, uint32_t flags)
     if (sound == NULL)
         return E_FAIL;
     fprintf(stderr, "aygshell: playing %s\n", (const char *)sound);
+    return S_OK;
+}
+
+/* The game stops with process scope: every sound it plays. */
+uint32_t SndStop(int32_t scope, void *sound)
+{
+    fprintf(stderr, "aygshell: stopped\n");
+    return S_OK;
+}
+
+uint32_t SndClose(void *sound)
+{
+    if (sound == NULL)
+        return E_FAIL;
+    free(sound);
     return S_OK;
 }

@@ -248,16 +248,16 @@ namespace StarLight
 
                         SpriteRectangle.X += ((int)(gvector.Y * 3));
                         SpriteRectangle.Y -= ((int)((gvector.X + 4) * 3));
-                        // The only recycling test is X past 1800, so a missile steered left, up or
-                        // down can stay in flight indefinitely.
-                        if (SpriteRectangle.X > 1800)
+                        // Recycled once X passes 1800 or drops below -300, or Y leaves -300 to 800,
+                        // whichever way the tilt steers it.
+                        if (SpriteRectangle.X > 1800 || SpriteRectangle.X < -300 || SpriteRectangle.Y < -300 || SpriteRectangle.Y > 800)
                             state = MissileSpriteStates.loaded;
                         break;
                     case MissileSpriteStates.flyingleft:
 
                         SpriteRectangle.X += ((int)(gvector.Y * 3 ));
                         SpriteRectangle.Y -= ((int)((gvector.X +4) * 3));
-                        if (SpriteRectangle.X > 1800)
+                        if (SpriteRectangle.X > 1800 || SpriteRectangle.X < -300 || SpriteRectangle.Y < -300 || SpriteRectangle.Y > 800)
                             state = MissileSpriteStates.loaded;
                         break;
                     case MissileSpriteStates.flyingcenter:
@@ -265,7 +265,7 @@ namespace StarLight
 
                         SpriteRectangle.X += ((int)(gvector.Y * 3 ));
                         SpriteRectangle.Y -= ((int)((gvector.X + 4) * 3));
-                        if (SpriteRectangle.X > 1800)
+                        if (SpriteRectangle.X > 1800 || SpriteRectangle.X < -300 || SpriteRectangle.Y < -300 || SpriteRectangle.Y > 800)
                             state = MissileSpriteStates.loaded;
                         break;
 

@@ -85,6 +85,7 @@ namespace StarLight
 		}
         public void Play()
 		{
+			Stop();
 			SndOpen(mySoundLocation, ref mySound);
 			SndPlayAsync(mySound, 0);
 		}
@@ -400,6 +401,10 @@ namespace StarLight
 			// Setup bitmaps
 			explosionBitmap = getBitmapResource("explosion.png");
 
+			// A second init (Main menu) replaces the bitmaps of the first.
+			foreach (Bitmap bitmap in alienBitmaps) bitmap.Dispose();
+			alienBitmaps.Clear();
+
 			// earth
 			alienBitmaps.Add(getBitmapResource("ground3.png"));
 
@@ -661,8 +666,10 @@ namespace StarLight
 			score = 0;
 
 			// The previous level's sprites must be removed before currentLevel is replaced.
-			// Otherwise they stay in GameSpriteLists.
+			// Otherwise they stay in GameSpriteLists. The intro level goes too, so attract builds
+			// it again.
 			removeLevel(currentLevel);
+			introloaded = false;
 
 			ship.Reset();
 
@@ -697,6 +704,8 @@ namespace StarLight
             waterunlock = 0;
             nuclearunlock = 0;
             huidiglevel++;
+			// The new level's music replaces whatever track is playing.
+			music1.Stop(); music2.Stop(); music3.Stop(); music4.Stop();
 			if (huidiglevel == 1)
 			{
                 music2.SoundLocation = (ApplicationFolder + "\\7.mp3");
@@ -1021,9 +1030,10 @@ namespace StarLight
                     break;
                 case GameStates.attract:
                     using (Graphics g = Graphics.FromImage(backBuffer)) {
-                        // The intro level is built only once per visit to attract. menuItem7
-                        // clears introloaded so it is built again.
-                        if (!introloaded) { initGameLevels(99); currentLevel = gameLevels[0] as GameLevel; activateLevel(currentLevel); introloaded = true; }
+                        // The intro level is built only once per visit to attract. newGame and
+                        // menuItem7 clear introloaded, so it is built again in place of the played
+                        // level, on the intro picture.
+                        if (!introloaded) { removeLevel(currentLevel); playField.Changebackground(getBitmapResource("intro.jpg")); initGameLevels(99); currentLevel = gameLevels[0] as GameLevel; activateLevel(currentLevel); introloaded = true; }
                         MyGVector = mySensor.GetGVector();
                         playField.Updateintro(g, ship.XUpdateValue, ship.YUpdateValue, ship.XUpdateValue, ship.YUpdateValue, ship.xposition, ship.yposition, ship.fuel, ship.shield, ship.damage, ship.SpriteRectangle.X, ship.SpriteRectangle.Y, MyGVector);
                         Invalidate();
@@ -1196,7 +1206,9 @@ namespace StarLight
 			// is rebuilt at the new size and the playfield is told to redraw.
 			if (playField != null)
 			{
+				Bitmap oldBuffer = backBuffer;
 				backBuffer = new Bitmap( ClientSize.Width, ClientSize.Height );
+				oldBuffer.Dispose();
                 playField.resize = true;
 			}
 		}
@@ -1214,13 +1226,15 @@ namespace StarLight
 		private void menuItem4_Click(object sender, System.EventArgs e)
 		{
 			string destfilename = ApplicationFolder + "\\level.txt";
+			// With no saved progress the level stays as it is.
+			if (!System.IO.File.Exists(destfilename)) return;
 			using (System.IO.StreamReader sr = new System.IO.StreamReader(destfilename))
 			{
-				// Every line is parsed and the last one wins. A missing file or a non-numeric line
-				// throws.
+				// Every line is parsed and the last number wins; a non-numeric line is passed over.
+				int level;
 				while (sr.Peek() >= 0)
 				{
-					huidiglevel = Int32.Parse(sr.ReadLine());
+					if (Int32.TryParse(sr.ReadLine(), out level)) huidiglevel = level;
 				}
 			}
 		}

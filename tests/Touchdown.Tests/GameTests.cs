@@ -190,10 +190,14 @@ namespace Touchdown.Tests
 		[Fact]
 		public void G6_EmptyTankReturnsToAttract()
 		{
+			Tick();
 			NewGame();
 			form.ship.fuel = 3;
 			Tick(10);
 			Assert.Equal("attract", State);
+			// Attract shows the intro scene again in place of the played level.
+			Tick();
+			Assert.Equal(22, PlayField.GameSpriteLists.Count);
 		}
 
 		[Fact]
@@ -204,6 +208,15 @@ namespace Touchdown.Tests
 			Assert.Equal(new[] { "Level 2" }, Briefed(() => Tick()));
 			Assert.Equal(1, form.huidiglevel);
 			Assert.Equal(191, Level.Waves.Count);
+			// Each level's music stops the track before it: music2 plays 6.mp3, then music3 7.mp3.
+			File.WriteAllText(Path.Combine(form.ApplicationFolder, "6.mp3"), "");
+			File.WriteAllText(Path.Combine(form.ApplicationFolder, "7.mp3"), "");
+			Press('N');
+			Briefed(() => Tick());
+			Press('N');
+			Assert.Equal(new[] { "Level 4" }, Briefed(() => Tick()));
+			Assert.Equal(IntPtr.Zero, Get(Get(form, "music2"), "mySound"));
+			Assert.NotEqual(IntPtr.Zero, Get(Get(form, "music3"), "mySound"));
 		}
 
 		[Fact]
@@ -223,6 +236,13 @@ namespace Touchdown.Tests
 		[Fact]
 		public void G9_SavedProgressStartsTheNextGame()
 		{
+			// Loading with no saved progress, or with no number saved, keeps the level.
+			string saved = Path.Combine(form.ApplicationFolder, "level.txt");
+			File.Delete(saved);
+			Menu("Load progress").PerformClick();
+			File.WriteAllText(saved, "x");
+			Menu("Load progress").PerformClick();
+			Assert.Equal(0, form.huidiglevel);
 			form.huidiglevel = 2;
 			Menu("Save progress").PerformClick();
 			Assert.Equal("2", File.ReadAllText(Path.Combine(form.ApplicationFolder, "level.txt")));
@@ -245,7 +265,9 @@ namespace Touchdown.Tests
 			form.huidiglevel = 2;
 			Assert.Equal(new[] { "Level 1" }, Briefed(() => Menu("Goto level 1").PerformClick()));
 			Assert.Equal(92, Level.Waves.Count);
+			int bitmaps = ((ArrayList)Get(form, "alienBitmaps")).Count;
 			Menu("Main menu").PerformClick();
+			Assert.Equal(bitmaps, ((ArrayList)Get(form, "alienBitmaps")).Count);
 			Assert.Equal("attract", State);
 			Assert.False(form.introloaded);
 		}

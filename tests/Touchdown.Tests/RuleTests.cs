@@ -167,6 +167,9 @@ namespace Touchdown.Tests
 			missile.Fire(100, 100, ShipSpriteStates.visibleleft, silence, silence, 4);
 			missile.Update(0, 0, still);
 			Assert.Equal(new Point(106, 130), missile.SpriteRectangle.Location);
+			// Tilted to steer it left, it comes back loaded once it has left the screen.
+			for (int i = 0; i < 70; i++) missile.Update(0, 0, new GVector { X = -4, Y = -2 });
+			Assert.Equal(MissileSpriteStates.loaded, missile.State);
 		}
 
 		[Fact]
