@@ -245,7 +245,7 @@ namespace Touchdown.Tests
 			Assert.Equal(0, form.huidiglevel);
 			form.huidiglevel = 2;
 			Menu("Save progress").PerformClick();
-			Assert.Equal("2", File.ReadAllText(Path.Combine(form.ApplicationFolder, "level.txt")));
+			Assert.Equal("2", File.ReadAllText(saved));
 			form.huidiglevel = 0;
 			Menu("Load progress").PerformClick();
 			Assert.Equal(2, form.huidiglevel);
