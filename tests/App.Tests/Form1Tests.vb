@@ -1,9 +1,9 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-''' <summary>One test for each job of the landing-sound tool (T1-T6), through Form1.</summary>
+''' <summary>One test for each job of the landing-sound tool, through Form1.</summary>
 Public Class Form1Tests
     <Fact>
-    Public Sub T1_StartShowsTheSavedSettings()
+    Public Sub StartShowsTheSavedSettings()
         Using form = OpenForm()
             Assert.Equal("TouchDown V1.0", form.Text)
             Assert.Equal(New Drawing.Point(120, 80), form.Location)
@@ -27,7 +27,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub T1_UnknownDeviceWarnsAndLoadingGoesOn()
+    Public Sub UnknownDeviceWarnsAndLoadingGoesOn()
         Dim captions As New List(Of String)
         Dim closer As New Timer With {.Interval = 50}
         AddHandler closer.Tick, Sub()
@@ -47,7 +47,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub T2_ConnectRetriesUntilTheSimulatorIsThere()
+    Public Sub ConnectRetriesUntilTheSimulatorIsThere()
         Using form = OpenForm()
             NoSimulator()
             Raise(form, "TimerConnection_Tick")
@@ -64,7 +64,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub T3_TouchdownShowsTheRateAndPlaysTheSound()
+    Public Sub TouchdownShowsTheRateAndPlaysTheSound()
         Using form = OpenForm()
             Simulator("0366=0" & vbLf & "030C=-512")
             Raise(form, "TimerConnection_Tick")
@@ -81,7 +81,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub T4_TestButtonPlaysAtZero()
+    Public Sub TestButtonPlaysAtZero()
         Using form = OpenForm()
             Dim played = Printed(Sub() form.Button1.PerformClick())
             Assert.Equal("Touchdown: 0 ft/min", form.Label1.Text)
@@ -90,7 +90,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub T5_ChoicesTakeEffectOnTheNextPlay()
+    Public Sub ChoicesTakeEffectOnTheNextPlay()
         File.Copy(Path.Combine(ProgramFolder, "touchdown.wav"), Path.Combine(ProgramFolder, "copy.wav"), True)
         Using form = OpenForm()
             form.cboAudioDevice.SelectedIndex = 0
@@ -106,7 +106,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub T6_ClosingSavesTheChoicesAndClosesTheConnection()
+    Public Sub ClosingSavesTheChoicesAndClosesTheConnection()
         Dim form = OpenForm()
         Simulator("0366=1")
         Raise(form, "TimerConnection_Tick")

@@ -15,7 +15,7 @@ using Xunit;
 namespace Touchdown.Tests
 {
 	/// <summary>
-	/// One test for each job of the game (G1-G13), through TouchdownForm as the program runs it:
+	/// One test for each job of the game, through TouchdownForm as the program runs it:
 	/// its timer tick, its menu, key, mouse and focus handlers.
 	/// </summary>
 	public class GameTests : IDisposable
@@ -105,7 +105,7 @@ namespace Touchdown.Tests
 		}
 
 		[Fact]
-		public void G1_StartsInAttractModeWithTheIntroScene()
+		public void StartsInAttractModeWithTheIntroScene()
 		{
 			Assert.Equal(new[] { "New Game", "Menu" }, form.Menu.MenuItems.Cast<MenuItem>().Select(m => m.Text));
 			Assert.Equal("attract", State);
@@ -119,7 +119,7 @@ namespace Touchdown.Tests
 		}
 
 		[Fact]
-		public void G2_NewGameBriefsThenBuildsTheLevel()
+		public void NewGameBriefsThenBuildsTheLevel()
 		{
 			NewGame();
 			Assert.Equal("playing", State);
@@ -130,7 +130,7 @@ namespace Touchdown.Tests
 		}
 
 		[Fact]
-		public void G3_FlyingScrollsTheWorldAndBurnsFuel()
+		public void FlyingScrollsTheWorldAndBurnsFuel()
 		{
 			NewGame();
 			AlienSprite first = Level.Waves.Cast<AttackWave>().First().ASprite;
@@ -147,7 +147,7 @@ namespace Touchdown.Tests
 		}
 
 		[Fact]
-		public void G4_EnterFiresTheCurrentWeaponAndOnlyAFlyingMissileScores()
+		public void EnterFiresTheCurrentWeaponAndOnlyAFlyingMissileScores()
 		{
 			NewGame();
 			Tick(20);
@@ -169,7 +169,7 @@ namespace Touchdown.Tests
 		}
 
 		[Fact]
-		public void G5_TopStripSwitchesWeaponsOnceCountedToFive()
+		public void TopStripSwitchesWeaponsOnceCountedToFive()
 		{
 			NewGame();
 			Mouse(200, 30);
@@ -188,7 +188,7 @@ namespace Touchdown.Tests
 		}
 
 		[Fact]
-		public void G6_EmptyTankReturnsToAttract()
+		public void EmptyTankReturnsToAttract()
 		{
 			Tick();
 			NewGame();
@@ -201,7 +201,7 @@ namespace Touchdown.Tests
 		}
 
 		[Fact]
-		public void G7_KeyNMovesToTheNextLevel()
+		public void KeyNMovesToTheNextLevel()
 		{
 			NewGame();
 			Press('N');
@@ -220,7 +220,7 @@ namespace Touchdown.Tests
 		}
 
 		[Fact]
-		public void G8_LetterKeys()
+		public void LetterKeys()
 		{
 			NewGame();
 			Press('F');
@@ -234,7 +234,7 @@ namespace Touchdown.Tests
 		}
 
 		[Fact]
-		public void G9_SavedProgressStartsTheNextGame()
+		public void SavedProgressStartsTheNextGame()
 		{
 			// Loading with no saved progress, or with no number saved, keeps the level.
 			string saved = Path.Combine(form.ApplicationFolder, "level.txt");
@@ -254,7 +254,7 @@ namespace Touchdown.Tests
 		}
 
 		[Fact]
-		public void G10_MenuItems()
+		public void MenuItems()
 		{
 			Menu("Touch cursor").PerformClick();
 			Assert.True(PlayField.showcursor);
@@ -273,7 +273,7 @@ namespace Touchdown.Tests
 		}
 
 		[Fact]
-		public void G11_LosingFocusPausesAndMutes()
+		public void LosingFocusPausesAndMutes()
 		{
 			uint volume = Volume();
 			Call("StarLightForm_LostFocus", form, EventArgs.Empty);
@@ -285,7 +285,7 @@ namespace Touchdown.Tests
 		}
 
 		[Fact]
-		public void G12_TitleShowsTheScoreWhilePlaying()
+		public void TitleShowsTheScoreWhilePlaying()
 		{
 			NewGame();
 			Tick();
@@ -294,7 +294,7 @@ namespace Touchdown.Tests
 		}
 
 		[Fact]
-		public void G13_ChangeModeReturnsTheResultName()
+		public void ChangeModeReturnsTheResultName()
 		{
 			Assert.Equal("DISP_CHANGE_SUCCESSFUL", new ScreenOrientation.ScreenMode().ChangeMode(270));
 		}
