@@ -356,11 +356,10 @@ namespace StarLight
 
 		public void ResetWave()
 		{
-			ScriptedSprite sprite = (ScriptedSprite)this.ASprite;
-			sprite.Reset();
-			sprite.CurrentAttackWave = this;
-			sprite.Visible = true;
-			sprite.Counter = 0;
+			ASprite.Reset();
+			ASprite.CurrentAttackWave = this;
+			ASprite.Visible = true;
+			ASprite.Counter = 0;
 		}
 
 		public bool WaveDestroyed()
@@ -595,8 +594,6 @@ namespace StarLight
 			
 			attackWave.ASprite.Visible = true;
 			
-			// Casts to ScriptedSprite, so ASprite must actually be one, otherwise this throws
-			// InvalidCastException.
 			attackWave.ResetWave();
 
 			return(attackWave);

@@ -427,15 +427,15 @@ namespace StarLight {
 				} else {
 					// centre
 					if ((deltax) < ((int)xpos + shipx)) {
-						deltax += (int)10;
+						deltax += 10;
 					} else {
-						deltax -= (int)10;
+						deltax -= 10;
 					}
 					if (deltay < (shipy)) {
-						deltay += (int)5;
+						deltay += 5;
 
 					} else if (deltay > (shipy)) {
-						deltay -= (int)5;
+						deltay -= 5;
 
 					}
 				}
@@ -468,15 +468,15 @@ namespace StarLight {
 				} else {
 					// centre
 					if ((deltax) < ((int)xpos + shipx)) {
-						deltax += (int)10;
+						deltax += 10;
 					} else {
-						deltax -= (int)10;
+						deltax -= 10;
 					}
 					// Vertical homing includes ypos when moving down but not when moving up.
 					if ((deltay) < ((int)ypos + shipy)) {
-						deltay += (int)5;
+						deltay += 5;
 					} else {
-						if (deltay > (shipy)) { deltay -= (int)5; };
+						if (deltay > (shipy)) { deltay -= 5; };
 					}
 				}
 			}

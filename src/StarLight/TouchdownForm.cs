@@ -958,10 +958,10 @@ namespace StarLight
 
         #region keyPress
         private void keyPress(char key) {
-            // Character 9 is Tab and 13 is Enter. Both fire.
-            if (key == ((char)9))
+            // Tab and Enter both fire.
+            if (key == '\t')
             { fireMissile(); return; }
-            if (key == ((char)13))
+            if (key == '\r')
             { fireMissile(); return; }
             // Upper-case letters act as direct controls: A sets editmode, F adds fuel, N forces a
             // level-up and Q and U change the music. editmode turns off the hit and collision
