@@ -77,14 +77,14 @@ namespace StarLight
         /// <param name="yspeed">the hint given to us for a speed in the y-direction, positive is down</param>
         public override void Update(int xspeed, int yspeed, GVector gvector)
         {
-            // Moves a fixed 2 pixels per update and ignores xspeed.
-            SpriteRectangle.X -= 2;
+            // Moves coloredBackgroundStarSpeed pixels per update and ignores xspeed.
+            SpriteRectangle.X -= coloredBackgroundStarSpeed;
             // On leaving the left edge the star re-enters at the right edge at a new random
             // height; for example, a bounding height of 320 gives Y in 0 to 316.
             if (SpriteRectangle.X < 0)
             {
                 SpriteRectangle.X = this.BoundingRectangle.Width;
-                SpriteRectangle.Y = rand.Next(this.BoundingRectangle.Height - 3);
+                SpriteRectangle.Y = rand.Next(this.BoundingRectangle.Height - coloredBackgroundStarHeight);
             }
         }
 

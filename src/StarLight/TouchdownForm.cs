@@ -1100,29 +1100,29 @@ namespace StarLight
 		}
 
 		/// <summary>
-		/// Key values 37 to 40 are the arrow keys: left, up, right and down. This handler changes
-		/// speed directly in steps of 5, so it can overshoot the limit by up to 4.
+		/// This handler changes speed directly in steps of 5, so it can overshoot the limit by up
+		/// to 4.
 		/// </summary>
 		private void StarLightForm_KeyDown(object sender, System.Windows.Forms.KeyEventArgs e)
 		{
-			switch ( e.KeyValue )
+			switch ( e.KeyCode )
 			{
-				case 40:
+				case Keys.Down:
 					if (shipYMoveSpeed < maxShipMoveSpeed) { shipYMoveSpeed += 5; }
 					ship.State = ShipSpriteStates.visiblecenter;
 					if (soundlife == 0) { myHeliPlayer.Play(); soundlife++; }
 					break;
-				case 38:
+				case Keys.Up:
 					if (shipYMoveSpeed > -maxShipMoveSpeed) { shipYMoveSpeed -= 5; }
 					ship.State = ShipSpriteStates.visiblecenter;
 					if (soundlife == 0) { myHeliPlayer.Play(); soundlife++; }
 					break;
-				case 37:
+				case Keys.Left:
 					if (shipXMoveSpeed > -maxShipMoveSpeed) { shipXMoveSpeed -= 5; }
 					ship.State = ShipSpriteStates.visibleleft;
 					if (soundlife == 0) { myHeliPlayer.Play(); soundlife++; }
 					break;
-				case 39:
+				case Keys.Right:
 					if (shipXMoveSpeed < maxShipMoveSpeed) { shipXMoveSpeed += 5; }
 					ship.State = ShipSpriteStates.visibleright;
 					if (soundlife == 0) { myHeliPlayer.Play(); soundlife++; }
