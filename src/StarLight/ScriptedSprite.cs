@@ -379,11 +379,9 @@ namespace StarLight {
 					if (!destroyed) {
 						Visible = true;
 					}
-					Random ra;
 					// A new Random on each respawn is seeded from the clock, so units respawning
 					// in the same frame can get the same value.
-					ra = new Random();
-					lifetime = ra.Next(0, 7);
+					lifetime = new Random().Next(0, 7);
 					deltax = startx;
 					deltay = starty;
 					playsound = true;
@@ -447,9 +445,7 @@ namespace StarLight {
 					if (!destroyed) {
 						Visible = true;
 					}
-					Random ra;
-					ra = new Random();
-					lifetime = ra.Next(0, 7);
+					lifetime = new Random().Next(0, 7);
 					deltax = startx;
 					deltay = starty;
 					playsound = true;

@@ -499,7 +499,6 @@ namespace StarLight
 			alienBitmaps.Add(getBitmapResource("blok2hoogr.png"));
 			
             // Load the InGame music
-            SoundPlayer myBassPlayer = new SoundPlayer();
             music1.SoundLocation = (ApplicationFolder + "\\1.mp3");
             music1.Play();
 
@@ -775,11 +774,6 @@ namespace StarLight
 			// still points at the old level.
 			removeLevel(currentLevel);
 			ship.Reset();
-
-			int currentLevelIndex = gameLevels.IndexOf(currentLevel);
-			currentLevelIndex++;
-			if (currentLevelIndex == gameLevels.Count)
-				currentLevelIndex = 0;
 
             // Only levels 0 to 2 can be built by initGameLevels. Any higher number replays level
             // 0.
@@ -1253,8 +1247,7 @@ namespace StarLight
 			// exists.
 			System.IO.File.Delete(destfilename);
 
-			string retreiveFile = ApplicationFolder + "\\level.txt";
-			System.IO.FileStream fileOut = new System.IO.FileStream(retreiveFile, System.IO.FileMode.CreateNew, System.IO.FileAccess.Write);
+			System.IO.FileStream fileOut = new System.IO.FileStream(destfilename, System.IO.FileMode.CreateNew, System.IO.FileAccess.Write);
 
 			System.IO.StreamWriter writer = new System.IO.StreamWriter(fileOut);
 			writer.Write(huidiglevel.ToString());
