@@ -815,15 +815,15 @@ namespace StarLight
                 // above 20 and adds 10 shield while shield is below 80. 98 advances the level. Any
                 // positive code that is left, including 74 and 98, is added to the score as it
                 // stands.
-                int heidiScore = currentLevel.CheckForHitScore(playField.missile, playField.Rockets, doorunlock, nuclearunlock, waterunlock);
-                if (heidiScore == 33) { hatchSound.Play(); doorunlock = doorunlock + 1; heidiScore = 1; }
-                if (heidiScore == 34) { hatchSound.Play(); nuclearunlock = nuclearunlock + 1; heidiScore = 1; }
-                if (heidiScore == 74) { if (ship.damage > 20) { ship.damage -= 10; } if (ship.shield < 80) { ship.shield += 10; } }
-                if (heidiScore == 35) { hatchSound.Play(); waterunlock = waterunlock + 1; heidiScore = 1; }
+                int hitScore = currentLevel.CheckForHitScore(playField.missile, playField.Rockets, doorunlock, nuclearunlock, waterunlock);
+                if (hitScore == 33) { hatchSound.Play(); doorunlock = doorunlock + 1; hitScore = 1; }
+                if (hitScore == 34) { hatchSound.Play(); nuclearunlock = nuclearunlock + 1; hitScore = 1; }
+                if (hitScore == 74) { if (ship.damage > 20) { ship.damage -= 10; } if (ship.shield < 80) { ship.shield += 10; } }
+                if (hitScore == 35) { hatchSound.Play(); waterunlock = waterunlock + 1; hitScore = 1; }
 				// levelUp rebuilds currentLevel, so the score is added only after the old level
 				// has been replaced.
-				if (heidiScore == 98) { levelUp(); }
-				if (heidiScore > 0) { this.score = this.score + heidiScore; }
+				if (hitScore == 98) { levelUp(); }
+				if (hitScore > 0) { this.score = this.score + hitScore; }
 			}
         }
 
