@@ -49,10 +49,9 @@ Public Class Form1
         deviceManager.LoadPlaybackDevices(cboAudioDevice)
 
         ' 2. Standardausgabe setzen und Event auslösen
-        Dim index As Integer = AudioDevice
         ' SoundDevice holds a position in the playback device list, not a device ID, so a changed
         ' device order at startup selects a different device.
-        If Not deviceManager.SelectDevice(cboAudioDevice, index) Then
+        If Not deviceManager.SelectDevice(cboAudioDevice, AudioDevice) Then
             MessageBox.Show(String.Format("The Device {0} is not found", AudioDevice), "Audio", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
 
